@@ -65,6 +65,7 @@ Public Class frmPreview
                     i -= 1
                     ViewerControl1.ViewPage = i
                 End If
+                Me.textPage.Text = ViewerControl1.ViewPage.ToString & " / " & Me._totalPage.ToString
                 btnPrev.Enabled = ViewerControl1.EnablePrevButton
                 btnNext.Enabled = ViewerControl1.EnableNextButton
             Case Keys.PageDown
@@ -73,6 +74,7 @@ Public Class frmPreview
                     i += 1
                     ViewerControl1.ViewPage = i
                 End If
+                Me.textPage.Text = ViewerControl1.ViewPage.ToString & " / " & Me._totalPage.ToString
                 btnPrev.Enabled = ViewerControl1.EnablePrevButton
                 btnNext.Enabled = ViewerControl1.EnableNextButton
         End Select
@@ -204,13 +206,11 @@ Public Class frmPreview
 
     Private beforePage As Integer
     ''' <summary>
-    ''' While the text still reads "n / total", IsNumeric is false and beforePage is kept. The box
-    ''' then shows the bare page number for editing.
+    ''' beforePage takes the page shown, which the buttons and keys may have changed. The box then
+    ''' shows the bare page number for editing.
     ''' </summary>
     Private Sub textPage_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles textPage.Enter
-        If IsNumeric(textPage.Text) Then
-            beforePage = CInt(textPage.Text)
-        End If
+        beforePage = ViewerControl1.ViewPage
         textPage.Text = ViewerControl1.ViewPage.ToString
     End Sub
 
