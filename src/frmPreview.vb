@@ -3,7 +3,7 @@ Imports System.Collections.Generic
 
 Public Class frmPreview
     Private _documentTitle As String = ""
-    Private _enabeSave As Boolean = True
+    Private _enableSave As Boolean = True
     Public Property DocumentTitle() As String
         Get
             Return Me._documentTitle
@@ -15,10 +15,10 @@ Public Class frmPreview
 
     Public Property EnableSave() As Boolean
         Get
-            Return Me._enabeSave
+            Return Me._enableSave
         End Get
         Set(ByVal value As Boolean)
-            Me._enabeSave = value
+            Me._enableSave = value
         End Set
     End Property
 
@@ -107,7 +107,7 @@ Public Class frmPreview
         Me.Text = Me._documentTitle
         ViewerControl1.PrintDocumentName = Me._documentTitle
 
-        Me.btnSave.Visible = Me._enabeSave
+        Me.btnSave.Visible = Me._enableSave
 
         ' TotalPage must be set before the form loads. If it is still 0, btnNext stays disabled.
         If Me.ViewerControl1.ViewPage > 1 Then
