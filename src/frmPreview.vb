@@ -57,22 +57,17 @@ Public Class frmPreview
     ''' child control has focus.
     ''' </summary>
     Private Sub frmPreview_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        Dim i As Integer
         Select Case e.KeyCode
             Case Keys.PageUp
                 If ViewerControl1.EnablePrevButton Then
-                    i = ViewerControl1.ViewPage
-                    i -= 1
-                    ViewerControl1.ViewPage = i
+                    ViewerControl1.ViewPage -= 1
                 End If
                 Me.textPage.Text = ViewerControl1.ViewPage.ToString & " / " & Me._totalPage.ToString
                 btnPrev.Enabled = ViewerControl1.EnablePrevButton
                 btnNext.Enabled = ViewerControl1.EnableNextButton
             Case Keys.PageDown
                 If ViewerControl1.EnableNextButton Then
-                    i = ViewerControl1.ViewPage
-                    i += 1
-                    ViewerControl1.ViewPage = i
+                    ViewerControl1.ViewPage += 1
                 End If
                 Me.textPage.Text = ViewerControl1.ViewPage.ToString & " / " & Me._totalPage.ToString
                 btnPrev.Enabled = ViewerControl1.EnablePrevButton
@@ -155,7 +150,6 @@ Public Class frmPreview
     End Function
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
-        Dim dlg As PrintDialog = Me.PrintDialog1
         If Me.ViewerControl1.SetPrinter(True, "") Then
             Me.ViewerControl1.PrintOut(Me._documentTitle)
         End If
